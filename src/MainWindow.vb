@@ -6,7 +6,7 @@ Partial Public Class MainWindow
     ''' <summary>
     ''' Pairs of character then entity name; the character sits at an even index and its name right
     ''' after it. Each character entry must be a single Char, or the positions in myChars stop
-    ''' lining up with the pairs. For a character listed twice, the first pair wins.
+    ''' lining up with the pairs.
     ''' </summary>
     Dim myList As String() = New String() {"À", "Agrave", "Á", "Aacute",
     "Â", "Acirc", "Ã", "Atilde", "Ä", "Auml", "Å", "Aring", "Æ", "AElig",
@@ -28,12 +28,12 @@ Partial Public Class MainWindow
     "&", "amp", "°", "deg", "º", "ordm", "©", "copy", "®", "reg", "™", "trade",
     "§", "sect", "¡", "iexcl", "¿", "iquest", "ˆ", "circ", "˜", "tilde",
     "´", "acute", "¨", "uml", "¸", "cedil", "¯", "macr", "¶", "para",
-    "¦", "rvbar", "•", "bull", "…", "hellip", "‰", "permil", "‾", "oline",
+    "¦", "brvbar", "•", "bull", "…", "hellip", "‰", "permil", "‾", "oline",
     "µ", "micro", "ª", "ordf", "¬", "not", "–", "ndash", "—", "mdash",
     "'", "apos", "ƒ", "fnof", "€", "euro", "£", "pound", "¢", "cent",
     "¥", "yen", "¤", "curren", "⅓", "frac13", "⅔", "frac23", "⅕", "frac15",
     "⅖", "frac25", "⅗", "frac35", "⅘", "frac45", "⅙", "frac16", "⅚", "frac56",
-    "⅛", "frac18", "⅜", "frac38", "⅝", "frac58", "⅞", "frac78", "'", "lsquo",
+    "⅛", "frac18", "⅜", "frac38", "⅝", "frac58", "⅞", "frac78", "‘", "lsquo",
     "’", "rsquo", "‚", "sbquo", "′", "prime", "†", "dagger", "„", "bdquo",
     "″", "Prime", "‡", "Dagger", "‹", "lsaquo", "›", "rsaquo", "〈", "lang",
     "〉", "rang", "↵", "crarr", "←", "larr", "→", "rarr", "↔", "harr", "↑",
