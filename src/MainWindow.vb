@@ -81,7 +81,7 @@ Partial Public Class MainWindow
             myChar = myString.Chars(i)
             ' Position in myChars equals the pair number. The keys are all single BMP characters,
             ' so a surrogate half never matches and passes through unchanged.
-            Dim num As Integer = myChars.IndexOf(myChar)
+            Dim pairNumber As Integer = myChars.IndexOf(myChar)
 
             ' These three characters are handled before the table lookup. The double quote and the
             ' curly double quotes 8220 and 8221 have no entry in myList.
@@ -91,10 +91,10 @@ Partial Public Class MainWindow
                 myText = myText & "&ldquo;"
             ElseIf myChar = ChrW(8221) Then
                 myText = myText & "&rdquo;"
-            ElseIf num >= 0 Then
+            ElseIf pairNumber >= 0 Then
                 ' For example, "Á" is pair 1, so its name is myList(2 * 1 + 1) = myList(3) =
                 ' "Aacute", giving "&Aacute;".
-                myText = myText & "&" & myList(2 * num + 1) & ";"
+                myText = myText & "&" & myList(2 * pairNumber + 1) & ";"
             Else
                 myText = myText & myChar
             End If
